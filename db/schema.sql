@@ -1,0 +1,305 @@
+-- Schema of the Lista_Control database: one table per row class of namespace Classes, its
+-- columns named as the properties (the business layer maps them by name, ignoring case).
+-- Loading it again drops the tables and their rows.
+DROP TABLE IF EXISTS zonas, paises, filiais, codigos_postais, enderecos, servicos, tipos_pacote, registo_clientes, databasefichas, rotas, viaturas, entidades, utilizadores, reclamacoes;
+
+CREATE TABLE zonas (
+    zona text PRIMARY KEY,
+    descricao text
+);
+
+CREATE TABLE paises (
+    pais text PRIMARY KEY,
+    nome text,
+    regra_iva text,
+    factura boolean,
+    guia boolean,
+    ue boolean
+);
+
+CREATE TABLE filiais (
+    filial text PRIMARY KEY,
+    nome text
+);
+
+CREATE TABLE codigos_postais (
+    pais text,
+    codigo_postal text,
+    localidade text,
+    PRIMARY KEY (pais, codigo_postal)
+);
+
+CREATE TABLE enderecos (
+    id_endereco serial PRIMARY KEY,
+    cliente text,
+    codigo text,
+    nome text,
+    contacto text,
+    telefone text,
+    morada1 text,
+    morada2 text,
+    codigopostal text,
+    cidade text,
+    pais text,
+    estado text,
+    email text,
+    usa_estado text
+);
+
+CREATE TABLE servicos (
+    servico text PRIMARY KEY,
+    nome text,
+    descricao text,
+    tipo text,
+    conversao numeric,
+    taxa_combustivel boolean,
+    peso_max numeric,
+    largura_max numeric,
+    altura_max numeric,
+    comprimento_max numeric,
+    n_volumes_max integer,
+    volumetria_max numeric,
+    empresa text,
+    empresa_servico text,
+    recolha_entrega boolean,
+    peso_max_cp numeric,
+    volumetria_max_cp numeric,
+    entrega_sabado boolean,
+    cobranca boolean,
+    modofaturacao text,
+    agendamentoentrega boolean,
+    contaups text,
+    cobrancadinheiro boolean,
+    ativo boolean,
+    dac boolean,
+    cod boolean,
+    agendamentorecolha boolean,
+    servicointerno boolean,
+    forcamedidas boolean,
+    servicotaxa boolean,
+    perimetromax numeric,
+    perimetroformulacalculo text,
+    perimetro boolean
+);
+
+CREATE TABLE tipos_pacote (
+    pacote text PRIMARY KEY,
+    descricao text,
+    codigo_ups text
+);
+
+CREATE TABLE registo_clientes (
+    id serial PRIMARY KEY,
+    nome text,
+    morada text,
+    codigopostal text,
+    localidade text,
+    pais text,
+    telefone text,
+    email text,
+    contacto text,
+    data date,
+    nif text
+);
+
+CREATE TABLE databasefichas (
+    id serial PRIMARY KEY,
+    nome text,
+    morada1 text,
+    morada2 text,
+    codigopostal text,
+    localidade text,
+    pais text,
+    contacto text,
+    telefone text,
+    web text,
+    telefonecontacto text,
+    emailcontacto text,
+    fax text,
+    email text,
+    ecliente boolean,
+    efornecedor boolean,
+    notas text,
+    mercado text,
+    servicos text,
+    tabelas text,
+    nif text,
+    numero text,
+    zonanota1 text,
+    zonanota2 text,
+    zonacentro text,
+    zonaoutros text
+);
+
+CREATE TABLE rotas (
+    rota text PRIMARY KEY,
+    tipo text,
+    descricao text,
+    filial text,
+    estafeta text
+);
+
+CREATE TABLE viaturas (
+    matricula text PRIMARY KEY,
+    descricao text,
+    kms integer,
+    filial text,
+    ativa boolean
+);
+
+CREATE TABLE entidades (
+    entidade serial PRIMARY KEY,
+    codigo text,
+    nome text,
+    tipo text,
+    filial text,
+    nif text,
+    telefone text,
+    telemovel text,
+    email text,
+    setoratividade text,
+    concorrencia text,
+    data date,
+    notas text,
+    propostasapresentadas text,
+    comercial text,
+    metodoentrada text,
+    metodoentradadescricao text,
+    morada text,
+    operador text,
+    contasexternas text,
+    site text,
+    enviofaturaautomaticaemails boolean,
+    enviofaturaautomaticaexcel boolean,
+    enviofaturapapel boolean,
+    recolhafema boolean,
+    goexpressconta text,
+    cttexpressoconta text,
+    notasapoiocliente text,
+    fichadatabase integer,
+    cttexpressocentro text,
+    linksdatabase text,
+    rotarecolha text,
+    datarecolha date,
+    rotaentrega text,
+    dataentrega date,
+    recolhafixa boolean,
+    datarecolhafinal date,
+    datarecolhainicial2 date,
+    datarecolhafinal2 date,
+    codigopostal text,
+    cidade text,
+    particular boolean,
+    situacao text,
+    pedidoconversaocliente boolean
+);
+
+CREATE TABLE utilizadores (
+    username text PRIMARY KEY,
+    password text,
+    nome text,
+    cargo text,
+    contacto text,
+    telefone text,
+    email text,
+    morada text,
+    codigo_postal text,
+    localidade text,
+    pais text,
+    ups_conta text,
+    ups_user text,
+    ups_pass text,
+    seguronacionaldata date,
+    segurointernacionaldata date,
+    conta_faturacao text,
+    desconto_taxa_combustivel numeric,
+    desconto_contra_reembolso_nacional numeric,
+    desconto_contra_reembolso_internacional numeric,
+    desconto_seguro_nacional numeric,
+    desconto_seguro_internacional numeric,
+    nif text,
+    ultimo_acesso date,
+    pagamentoportes text,
+    contaterceiros text,
+    contasuspensa boolean,
+    motivosuspensao text,
+    entregarecolhamorada boolean,
+    envialiaconta text,
+    filial text,
+    agenciaenvialia text,
+    notas text,
+    emailsvalidacaopackinglist text,
+    exportacaoautomatica boolean,
+    visitado boolean,
+    datavisita date,
+    comercialvisita text,
+    pagamentodespesasalfandegarias boolean,
+    pagamentodespesasalfandegariasconta text,
+    atualizardados boolean,
+    gravacaoautomaticamoradas boolean,
+    codigoclienteenvialia text,
+    agendamentoentrega boolean,
+    data_criacao date,
+    entidade integer,
+    rotarecolha text,
+    datarecolha date,
+    rotaentrega text,
+    dataentrega date,
+    recolhafema boolean,
+    goexpressconta text,
+    cttexpressocentro text,
+    cttexpressoconta text,
+    faturacaoconsolidada boolean,
+    agendamentorecolha boolean,
+    enviodacsemails text,
+    converterinterno boolean,
+    horalimiterecolha text,
+    pagamentoato boolean,
+    filialexterna text,
+    particular boolean,
+    notificacaosms boolean,
+    notificacaoemail boolean,
+    notificacaotelefone boolean,
+    deferias boolean,
+    modeloentradacaixas text,
+    logisticamodeloemailvalidacaopackinglist text,
+    logisticamodeloexportacaostock text,
+    logisticamodelocriacaopedidoexpedicao text,
+    logisticametodocriacaopedidoexpedicao text,
+    logisticacriarpedidoexpedicaocarregamoradasentradacaixas boolean,
+    logisticacriarpedidoexpedicaosemexpedicao boolean,
+    logisticacriarpedidoexpedicaocodigonomecliente boolean,
+    logisticacriarpedidoexpedicaoencomendacodigocliente boolean,
+    logisticacriarpedidoexpedicaoencomendacomcod boolean,
+    emailsnotificacaocod text
+);
+
+CREATE TABLE reclamacoes (
+    id serial PRIMARY KEY,
+    cartaporteid integer,
+    empresa text,
+    numero text,
+    cartaporte text,
+    cliente text,
+    data date,
+    tipoid integer,
+    descricaomercadoria text,
+    descricao text,
+    tipoembalagemid integer,
+    pesodanificado numeric,
+    valormercadoria numeric,
+    valormercadoriadanificada numeric,
+    analisecausa text,
+    valoroperador numeric,
+    faturaoperador text,
+    valorcliente numeric,
+    faturacliente text,
+    datafecho date,
+    observacoesfecho text,
+    estado text,
+    contacto text,
+    cartaportereposicao text,
+    operador text,
+    serie text,
+    carta_porte text
+);
