@@ -45,7 +45,7 @@ End Class
 
 Public Class UltraGridLayout
     Public ReadOnly Property BandsSerializer As New List(Of UltraGridBand)
-    Public Property AutoFitStyle As AutoFitStyle = AutoFitStyle.None
+    Public Property AutoFitStyle As AutoFitStyle
 End Class
 
 Public Class UltraGrid
