@@ -23,13 +23,12 @@ End Class
 Public Class UltraGridColumn
     Public Sub New(key As String)
         Me.Key = key
-        Header.Caption = key
     End Sub
 
     Public ReadOnly Property Key As String
     Public ReadOnly Property Header As New UltraGridColumnHeader
     Public Property CellActivation As Activation
-    Public Property Width As Integer = 100
+    Public Property Width As Integer
     Public Property Hidden As Boolean
 End Class
 
