@@ -36,7 +36,7 @@ Public Class lcDataBaseFichas : Inherits Lista_Control.lcBase
         Dim objBand As New Infragistics.Win.UltraWinGrid.UltraGridBand(datagrid.DataMember, -1)
 
         ' Running display position. Every column takes the next index, hidden ones included, so
-        ' positions run 0 (ID) to 24 (ZonaOutros). A new column needs its own ac += 1, or it will
+        ' positions run 0 (ID) to 25 (ZonaOutros). A new column needs its own ac += 1, or it will
         ' share a slot with the next one.
         Dim ac As Int16 = 0
 
@@ -271,7 +271,7 @@ Public Class lcDataBaseFichas : Inherits Lista_Control.lcBase
         ac += 1
         objBand.Columns.Add(x)
 
-        ' The band is registered only once all 25 columns have been added to it.
+        ' The band is registered only once all 26 columns have been added to it.
         datagrid.DisplayLayout.BandsSerializer.Add(objBand)
         ' Only the last visible column changes width. The others keep their set widths, 200 each
         ' (ID would be 100 if shown).
