@@ -46,8 +46,6 @@ Public Class Entidade
     Public Property Cidade As String
     Public Property Particular As Boolean
     Public Property Situacao As String
-    ''' <summary>True once the conversion of this entity to a client was asked for.</summary>
-    Public Property PedidoConversaoCliente As Boolean
 End Class
 
 ''' <summary>

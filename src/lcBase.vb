@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports Classes
 Imports Infragistics.Win.UltraWinGrid
@@ -93,18 +92,10 @@ Public MustInherit Class lcBase
     ''' </summary>
     Private Sub Abrir(ParamArray argumentos() As Object)
         If String.IsNullOrEmpty(frm_Manutencao) Then Return
-        Dim tipo = AppDomain.CurrentDomain.GetAssemblies().SelectMany(AddressOf Tipos).
+        Dim tipo = AppDomain.CurrentDomain.GetAssemblies().SelectMany(Function(a) a.GetTypes()).
             FirstOrDefault(Function(t) t.Name = frm_Manutencao AndAlso GetType(Form).IsAssignableFrom(t))
         If tipo Is Nothing Then Throw New InvalidOperationException("O formulário " & frm_Manutencao & " não existe.")
         CType(Activator.CreateInstance(tipo, argumentos), Form).Show()
     End Sub
-
-    Private Shared Function Tipos(assembly As Assembly) As IEnumerable(Of Type)
-        Try
-            Return assembly.GetTypes()
-        Catch ex As ReflectionTypeLoadException
-            Return ex.Types.Where(Function(t) t IsNot Nothing)
-        End Try
-    End Function
 
 End Class
