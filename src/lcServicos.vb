@@ -254,43 +254,18 @@ Public Class lcServicos
 		aa += 1
 		LocalBand.Columns.Add(LocalColumn)
 
-		' Columns 0 to 22 are used above, so aa is 23 here and the helper columns continue from
-		' 23. Ord is an Integer copy of the Short counter and is copied back after each call. Any
-		' advance the helper makes to Ord therefore carries into the next column.
-		Dim Ord As Integer = aa
-		Helper.ConfigurarColuna(LocalBand, Ord, "CobrancaDinheiro", "Cobrança Dinheiro", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-		' CType to Short raises OverflowException if Ord ever exceeds 32767.
-		aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "Ativo", "Ativo", True, 50, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "DAC", "DAC", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "COD", "COD", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "AgendamentoRecolha", "AgendamentoRecolha", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "ServicoInterno", "ServicoInterno", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "ForcaMedidas", "ForcaMedidas", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "ServicoTaxa", "ServicoTaxa", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "PerimetroMAX", "PerimetroMAX", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "PerimetroFormulaCalculo", "PerimetroFormulaCalculo", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-        aa = CType(Ord, Short)
-        Ord = aa
-        Helper.ConfigurarColuna(LocalBand, Ord, "Perimetro", "Perimetro", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
-		aa = CType(Ord, Short)
+		' Columns 0 to 22 are used above, so aa is 23 here and the helper columns continue from 23.
+		Helper.ConfigurarColuna(LocalBand, aa, "CobrancaDinheiro", "Cobrança Dinheiro", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "Ativo", "Ativo", True, 50, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "DAC", "DAC", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "COD", "COD", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "AgendamentoRecolha", "AgendamentoRecolha", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "ServicoInterno", "ServicoInterno", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "ForcaMedidas", "ForcaMedidas", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "ServicoTaxa", "ServicoTaxa", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "PerimetroMAX", "PerimetroMAX", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "PerimetroFormulaCalculo", "PerimetroFormulaCalculo", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
+        Helper.ConfigurarColuna(LocalBand, aa, "Perimetro", "Perimetro", False, 10, Infragistics.Win.UltraWinGrid.Activation.NoEdit)
 		datagrid.DisplayLayout.BandsSerializer.Add(LocalBand)
         ' The last visible column is stretched to fill the grid's width, so its Width acts only as
         ' a minimum. The other columns keep the widths set above.
