@@ -364,7 +364,7 @@ Public Class lcEntidadesApoioCliente
     ' every row.
     If resultado IsNot Nothing AndAlso Not String.IsNullOrEmpty(Filial) AndAlso Filial.ToLower() <> "sede" Then
       'Selecionar consoante o que está na filial'
-      resultado = resultado.Where(Function(x) Not String.IsNullOrEmpty(CType(x, Entidade).Filial) AndAlso CType(x, Entidade).Filial.ToLower() = Filial.ToLower()).Select(Function(x) x).ToList()
+      resultado = resultado.Where(Function(x) Not String.IsNullOrEmpty(x.Filial) AndAlso x.Filial.ToLower() = Filial.ToLower()).Select(Function(x) x).ToList()
     End If
     Return resultado
   End Function
